@@ -85,8 +85,8 @@ Public Class Form1Tests
         Return fileName
     End Function
 
-    Private Function Translated() As String()
-        Return English.Select(Function(line, i) If(i = 0, "Démarrer", "T " & line)).ToArray()
+    Private Shared Function ReadTranslation(fileName As String) As String()
+        Return File.ReadAllText(fileName, Latin1).Split({vbCrLf}, StringSplitOptions.None)
     End Function
 
     <Fact>
@@ -100,8 +100,9 @@ Public Class Form1Tests
     <Fact>
     Public Sub Open_ShowsTheTranslationBesideTheEnglish()
         WithForm(Sub(form)
-                     Open(form, WriteTranslation(Translated()))
-                     Assert.Equal(Translated(), Column(form, 0))
+                     Dim translated = English.Select(Function(line, i) If(i = 0, "Démarrer", "T " & line)).ToArray()
+                     Open(form, WriteTranslation(translated))
+                     Assert.Equal(translated, Column(form, 0))
                      Assert.Equal(English, Column(form, 1))
                  End Sub)
     End Sub
@@ -178,7 +179,7 @@ Public Class Form1Tests
                      Answer(Choose(chosen))
                      form.SaveToolStripMenuItem.PerformClick()
                      Assert.Equal({"Save"}, Captions)
-                     Assert.Equal(English, File.ReadAllText(chosen, Latin1).Split({vbCrLf}, StringSplitOptions.None))
+                     Assert.Equal(English, ReadTranslation(chosen))
                  End Sub)
     End Sub
 
@@ -190,11 +191,11 @@ Public Class Form1Tests
                      Dim chosen = TempFile(".jlt")
                      Answer(Choose(chosen))
                      form.SaveAsToolStripMenuItem.PerformClick()
-                     Assert.Equal(English, File.ReadAllText(chosen, Latin1).Split({vbCrLf}, StringSplitOptions.None))
+                     Assert.Equal(English, ReadTranslation(chosen))
                      form.ListView1.Items(0).Text = "Démarrer"
                      form.SaveToolStripMenuItem.PerformClick()
-                     Assert.Equal("Démarrer", File.ReadAllText(chosen, Latin1).Split({vbCrLf}, StringSplitOptions.None)(0))
-                     Assert.Equal(English, File.ReadAllText(opened, Latin1).Split({vbCrLf}, StringSplitOptions.None))
+                     Assert.Equal("Démarrer", ReadTranslation(chosen)(0))
+                     Assert.Equal(English, ReadTranslation(opened))
                      Assert.Equal({"Open", "Save"}, Captions)
                  End Sub)
     End Sub
@@ -214,7 +215,7 @@ Public Class Form1Tests
                      Answer(Reply(DialogResult.Yes), Choose(chosen))
                      form.ExitToolStripMenuItem.PerformClick()
                      Assert.True(form.IsDisposed)
-                     Assert.Equal(English, File.ReadAllText(chosen, Latin1).Split({vbCrLf}, StringSplitOptions.None))
+                     Assert.Equal(English, ReadTranslation(chosen))
                  End Sub)
         Assert.Equal({"Save before exit?", "Save before exit?", "Save before exit?", "Save"}, Captions)
     End Sub
