@@ -67,7 +67,7 @@ Public Class Form1
                 tempstr = tempstr & ListView1.Items(i).Text & Char.ConvertFromUtf32(0)
             Next
 
-            Dim SecondHeaderMemory As Byte() = {&H48, &H1, &H0, &H0, (tempstr.Length + 1) Mod 256, Math.Round((tempstr.Length + 1 - ((tempstr.Length + 1) Mod 256)) / 255), &H0, &H0, &H0}
+            Dim SecondHeaderMemory As Byte() = {&H48, &H1, &H0, &H0, (tempstr.Length + 1) Mod 256, Math.Round((tempstr.Length + 1 - ((tempstr.Length + 1) Mod 256)) / 256), &H0, &H0, &H0}
             Dim MainChunk(HeaderMemory.Count - 1 + 4) As Byte
 
             MainChunk(0) = &H0

@@ -119,7 +119,7 @@ Public Class Form1Tests
     <Fact>
     Public Sub Export_WritesHeaderTextOffsetsAndTheTrailingBytes()
         WithForm(Sub(form)
-                     form.ListView1.Items(0).Text = "Démarrer"
+                     form.ListView1.Items(0).Text = New String("é"c, 40000)
                      Dim rows = Column(form, 0)
                      Dim text = String.Join(vbNullChar, rows) & vbNullChar
                      Dim expected As New MemoryStream()
