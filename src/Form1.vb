@@ -113,11 +113,13 @@ Public Class Form1
             SaveDialog()
         End If
     End Sub
-    Private Sub SaveDialog()
+    Private Function SaveDialog() As Boolean
         If SFD.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             Save(SFD.FileName)
+            Return True
         End If
-    End Sub
+        Return False
+    End Function
     Private Sub Save(ByVal FileName)
         Dim LanguageToWrite As String = ListView1.Items.Item(0).Text
 
@@ -147,7 +149,7 @@ Public Class Form1
     Private Sub Form1_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Dim userselection As MsgBoxResult = MsgBox("Do you want to save your work before exit?", MsgBoxStyle.YesNoCancel, "Save before exit?")
         If userselection = MsgBoxResult.Yes Then
-            SaveDialog()
+            e.Cancel = Not SaveDialog()
         ElseIf userselection = MsgBoxResult.Cancel Then
             e.Cancel = True
         End If

@@ -206,6 +206,9 @@ Public Class Form1Tests
                      Answer(Reply(DialogResult.Cancel))
                      form.ExitToolStripMenuItem.PerformClick()
                      Assert.False(form.IsDisposed)
+                     Answer(Reply(DialogResult.Yes), Reply(DialogResult.Cancel))
+                     form.ExitToolStripMenuItem.PerformClick()
+                     Assert.False(form.IsDisposed)
                      Answer(Reply(DialogResult.No))
                      form.ExitToolStripMenuItem.PerformClick()
                      Assert.True(form.IsDisposed)
@@ -217,7 +220,7 @@ Public Class Form1Tests
                      Assert.True(form.IsDisposed)
                      Assert.Equal(English, ReadTranslation(chosen))
                  End Sub)
-        Assert.Equal({"Save before exit?", "Save before exit?", "Save before exit?", "Save"}, Captions)
+        Assert.Equal({"Save before exit?", "Save before exit?", "Save", "Save before exit?", "Save before exit?", "Save"}, Captions)
     End Sub
 
     <Fact>
