@@ -24,7 +24,7 @@ Public Class Form1
 
             Dim i As Int32
             For i = 0 To OriginalLanguage.Count - 1
-                ListView1.Items.Add(Language(i)).SubItems.Add(OriginalLanguage(i))
+                ListView1.Items.Add(If(i < Language.Count, Language(i), OriginalLanguage(i))).SubItems.Add(OriginalLanguage(i))
             Next
 
             ListView1.Columns(0).Width = -1

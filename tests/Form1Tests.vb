@@ -21,7 +21,7 @@ Public Class Form1Tests
     End Class
 
     ' Answers, one after another, the modal forms (message boxes, file dialogs) that the next clicks open.
-    Private Sub Answer(ParamArray answers() As Action(Of Form))
+    Private Function Answer(ParamArray answers() As Action(Of Form)) As Timer
         Dim pending As New Queue(Of Action(Of Form))(answers)
         Dim answered As Form = Nothing
         Dim timer As New Timer With {.Interval = 50}
@@ -38,7 +38,8 @@ Public Class Form1Tests
                 Next
             End Sub
         timer.Start()
-    End Sub
+        Return timer
+    End Function
 
     Private Shared Function Reply(result As DialogResult) As Action(Of Form)
         Return Sub(f) f.DialogResult = result
@@ -108,11 +109,13 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub Open_OfAShorterFile_SaysItCouldNotOpen()
+    Public Sub Open_OfAShorterFile_KeepsTheEnglishForTheMissingRows()
         WithForm(Sub(form)
-                     Answer(Choose(WriteTranslation(English.Skip(1))), Reply(DialogResult.OK))
+                     Dim answering = Answer(Choose(WriteTranslation({"Démarrer"})), Reply(DialogResult.OK))
                      form.OpenToolStripMenuItem.PerformClick()
-                     Assert.Equal({"Open", "JJ2LT"}, Captions)
+                     answering.Dispose()
+                     Assert.Equal({"Open"}, Captions)
+                     Assert.Equal({"Démarrer"}.Concat(English.Skip(1)), Column(form, 0))
                  End Sub)
     End Sub
 
