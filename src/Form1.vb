@@ -20,11 +20,12 @@ Public Class Form1
             Dim OriginalLanguage() As String = OriginalLanguageString.Replace(Char.ConvertFromUtf32(&HA), "").Split(Char.ConvertFromUtf32(&HD))
             Dim Language() As String = LanguageString.Replace(Char.ConvertFromUtf32(&HA), "").Split(Char.ConvertFromUtf32(&HD))
 
+            If Language.Count < OriginalLanguage.Count Then Throw New IndexOutOfRangeException()
             ListView1.Items.Clear()
 
             Dim i As Int32
             For i = 0 To OriginalLanguage.Count - 1
-                ListView1.Items.Add(If(i < Language.Count, Language(i), OriginalLanguage(i))).SubItems.Add(OriginalLanguage(i))
+                ListView1.Items.Add(Language(i)).SubItems.Add(OriginalLanguage(i))
             Next
 
             ListView1.Columns(0).Width = -1

@@ -21,7 +21,7 @@ Public Class Form1Tests
     End Class
 
     ' Answers, one after another, the modal forms (message boxes, file dialogs) that the next clicks open.
-    Private Function Answer(ParamArray answers() As Action(Of Form)) As Timer
+    Private Sub Answer(ParamArray answers() As Action(Of Form))
         Dim pending As New Queue(Of Action(Of Form))(answers)
         Dim answered As Form = Nothing
         Dim timer As New Timer With {.Interval = 50}
@@ -38,8 +38,7 @@ Public Class Form1Tests
                 Next
             End Sub
         timer.Start()
-        Return timer
-    End Function
+    End Sub
 
     Private Shared Function Reply(result As DialogResult) As Action(Of Form)
         Return Sub(f) f.DialogResult = result
@@ -109,13 +108,12 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub Open_OfAShorterFile_KeepsTheEnglishForTheMissingRows()
+    Public Sub Open_OfAShorterFile_SaysItCouldNotOpen_AndKeepsTheList()
         WithForm(Sub(form)
-                     Dim answering = Answer(Choose(WriteTranslation({"Démarrer"})), Reply(DialogResult.OK))
+                     Answer(Choose(WriteTranslation(English.Skip(1))), Reply(DialogResult.OK))
                      form.OpenToolStripMenuItem.PerformClick()
-                     answering.Dispose()
-                     Assert.Equal({"Open"}, Captions)
-                     Assert.Equal({"Démarrer"}.Concat(English.Skip(1)), Column(form, 0))
+                     Assert.Equal({"Open", "JJ2LT"}, Captions)
+                     Assert.Equal(English, Column(form, 0))
                  End Sub)
     End Sub
 
