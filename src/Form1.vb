@@ -140,11 +140,11 @@ Public Class Form1
     End Sub
 
     Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
-        MsgBox("Jazz Jackrabbit Language Translator: Version 2.0" + Chr(13) + Chr(10) + "Created & Developed by: SOLVEREN" + Chr(13) + Chr(10) + "2008" + Chr(13) + Chr(10) + Chr(13) + Chr(10) + "Dedicated to the J2O Community", 64, "About...")
+        MsgBox("Jazz Jackrabbit Language Translator: Version 2.0" + Chr(13) + Chr(10) + "Created & Developed by: SOLVEREN" + Chr(13) + Chr(10) + "2008" + Chr(13) + Chr(10) + Chr(13) + Chr(10) + "Dedicated to the J2O Community", MsgBoxStyle.Information, "About...")
     End Sub
 
     Private Sub HowToUseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HowToUseToolStripMenuItem.Click
-        MsgBox("Edit the boxes to the left, by pressing ENTER several times." + Chr(13) + Chr(10) + "Press ""File"" to open, save or export your language file.", 32, "How to use...")
+        MsgBox("Edit the boxes to the left, by pressing ENTER several times." + Chr(13) + Chr(10) + "Press ""File"" to open, save or export your language file.", MsgBoxStyle.Question, "How to use...")
     End Sub
 
     Private Sub Form1_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
