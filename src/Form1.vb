@@ -17,8 +17,8 @@ Public Class Form1
                 LanguageString = System.IO.File.ReadAllText(FileName, ISOenc)
             End If
 
-            Dim OriginalLanguage() As String = OriginalLanguageString.Replace(Char.ConvertFromUtf32(&HA), "").Split(Char.ConvertFromUtf32(&HD))
-            Dim Language() As String = LanguageString.Replace(Char.ConvertFromUtf32(&HA), "").Split(Char.ConvertFromUtf32(&HD))
+            Dim OriginalLanguage() As String = OriginalLanguageString.Replace(vbLf, "").Split(vbCr)
+            Dim Language() As String = LanguageString.Replace(vbLf, "").Split(vbCr)
 
             If Language.Count < OriginalLanguage.Count Then Throw New IndexOutOfRangeException()
             ListView1.Items.Clear()
@@ -65,7 +65,7 @@ Public Class Form1
                 HeaderMemory.Add(arg)
                 HeaderMemory.Add(0)
                 HeaderMemory.Add(0)
-                tempstr = tempstr & ListView1.Items(i).Text & Char.ConvertFromUtf32(0)
+                tempstr = tempstr & ListView1.Items(i).Text & vbNullChar
             Next
 
             Dim SecondHeaderMemory As Byte() = {&H48, &H1, &H0, &H0, (tempstr.Length + 1) Mod 256, Math.Round((tempstr.Length + 1 - ((tempstr.Length + 1) Mod 256)) / 256), &H0, &H0, &H0}
@@ -125,7 +125,7 @@ Public Class Form1
         Dim LanguageToWrite As String = ListView1.Items.Item(0).Text
 
         For i As Int32 = 1 To ListView1.Items.Count - 1
-            LanguageToWrite = LanguageToWrite + Chr(13) + Chr(10) + ListView1.Items.Item(i).Text
+            LanguageToWrite = LanguageToWrite + vbCrLf + ListView1.Items.Item(i).Text
         Next
 
         System.IO.File.WriteAllText(FileName, LanguageToWrite, ISOenc)
@@ -140,11 +140,11 @@ Public Class Form1
     End Sub
 
     Private Sub AboutToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AboutToolStripMenuItem.Click
-        MsgBox("Jazz Jackrabbit Language Translator: Version 2.0" + Chr(13) + Chr(10) + "Created & Developed by: SOLVEREN" + Chr(13) + Chr(10) + "2008" + Chr(13) + Chr(10) + Chr(13) + Chr(10) + "Dedicated to the J2O Community", MsgBoxStyle.Information, "About...")
+        MsgBox("Jazz Jackrabbit Language Translator: Version 2.0" + vbCrLf + "Created & Developed by: SOLVEREN" + vbCrLf + "2008" + vbCrLf + vbCrLf + "Dedicated to the J2O Community", MsgBoxStyle.Information, "About...")
     End Sub
 
     Private Sub HowToUseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HowToUseToolStripMenuItem.Click
-        MsgBox("Edit the boxes to the left, by pressing ENTER several times." + Chr(13) + Chr(10) + "Press ""File"" to open, save or export your language file.", MsgBoxStyle.Question, "How to use...")
+        MsgBox("Edit the boxes to the left, by pressing ENTER several times." + vbCrLf + "Press ""File"" to open, save or export your language file.", MsgBoxStyle.Question, "How to use...")
     End Sub
 
     Private Sub Form1_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
