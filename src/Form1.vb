@@ -82,7 +82,7 @@ Public Class Form1
 
             Dim EndOfFileContent() As Byte = My.Resources.endoffile
 
-            Dim languagePart As Byte() = System.Text.Encoding.GetEncoding("ISO-8859-1").GetBytes(tempstr)
+            Dim languagePart As Byte() = ISOenc.GetBytes(tempstr)
             Dim tempfile(languagePart.Length + MainChunk.Length + SecondHeaderMemory.Length + EndOfFileContent.Length - 1) As Byte
 
             System.Array.ConstrainedCopy(SecondHeaderMemory, 0, tempfile, 0, SecondHeaderMemory.Length)
