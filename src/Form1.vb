@@ -56,13 +56,13 @@ Public Class Form1
 
             For i As Integer = 0 To ListView1.Items.Count - 1
                 Dim length As Integer = tempstr.Length + 1
-                Dim arg As Integer = 0
+                Dim highByte As Integer = 0
                 While length > 255
-                    arg += 1
+                    highByte += 1
                     length -= 256
                 End While
                 HeaderMemory.Add(length)
-                HeaderMemory.Add(arg)
+                HeaderMemory.Add(highByte)
                 HeaderMemory.Add(0)
                 HeaderMemory.Add(0)
                 tempstr = tempstr & ListView1.Items(i).Text & vbNullChar
