@@ -83,14 +83,14 @@ Public Class Form1
             Dim EndOfFileContent() As Byte = My.Resources.endoffile
 
             Dim languagePart As Byte() = ISOenc.GetBytes(tempstr)
-            Dim tempfile(languagePart.Length + MainChunk.Length + SecondHeaderMemory.Length + EndOfFileContent.Length - 1) As Byte
+            Dim FileContent(languagePart.Length + MainChunk.Length + SecondHeaderMemory.Length + EndOfFileContent.Length - 1) As Byte
 
-            System.Array.ConstrainedCopy(SecondHeaderMemory, 0, tempfile, 0, SecondHeaderMemory.Length)
-            System.Array.ConstrainedCopy(languagePart, 0, tempfile, SecondHeaderMemory.Length, languagePart.Length)
-            System.Array.ConstrainedCopy(MainChunk, 0, tempfile, languagePart.Length + SecondHeaderMemory.Length, MainChunk.Length)
-            System.Array.ConstrainedCopy(EndOfFileContent, 0, tempfile, languagePart.Length + SecondHeaderMemory.Length + MainChunk.Length, EndOfFileContent.Length)
+            System.Array.ConstrainedCopy(SecondHeaderMemory, 0, FileContent, 0, SecondHeaderMemory.Length)
+            System.Array.ConstrainedCopy(languagePart, 0, FileContent, SecondHeaderMemory.Length, languagePart.Length)
+            System.Array.ConstrainedCopy(MainChunk, 0, FileContent, languagePart.Length + SecondHeaderMemory.Length, MainChunk.Length)
+            System.Array.ConstrainedCopy(EndOfFileContent, 0, FileContent, languagePart.Length + SecondHeaderMemory.Length + MainChunk.Length, EndOfFileContent.Length)
 
-            System.IO.File.WriteAllBytes(SFDxprt.FileName, tempfile)
+            System.IO.File.WriteAllBytes(SFDxprt.FileName, FileContent)
 
         End If
     End Sub
